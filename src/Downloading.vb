@@ -75,6 +75,14 @@ Public Class Downloading
     End Sub
 
     Public Function GetLocalizedString(key As String) As String
+        Return GetLocalizedString(key, translations, currentLanguage, enLangDict)
+    End Function
+
+    ''' <summary>
+    ''' The text of key in currentLanguage, else in English, else the key itself. Form1 shares it.
+    ''' </summary>
+    Public Shared Function GetLocalizedString(key As String, translations As Dictionary(Of String, Dictionary(Of String, String)),
+                                              currentLanguage As String, enLangDict As Dictionary(Of String, String)) As String
         Try
             ' Check if the key exists in the translations dictionary for the current language
             If translations.ContainsKey(currentLanguage) Then

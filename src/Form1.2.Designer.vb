@@ -65,4 +65,20 @@ Partial Class Form1
     Friend WithEvents Preferred_model_Combo As ComboBox
     Friend WithEvents TableLayoutPanel14 As TableLayoutPanel
     Friend WithEvents TableLayoutPanel15 As TableLayoutPanel
+    Friend WithEvents DownloadGGML_BTN As Button
+    Friend WithEvents OpenModelsFolder_BTN As Button
+    Friend WithEvents DownloadMediumModel_BTN As Button
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents TableLayoutPanel16 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel17 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel18 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel19 As TableLayoutPanel
+    Friend WithEvents OpenWhisperFolder_BTN As Button
+    Friend WithEvents DownloadAndInstallAuto_BTN As Button
+    Friend WithEvents OpenWhisperGitHub_BTN As Button
+    Friend WithEvents Whisper_Name_Lbl As LinkLabel
+    Friend WithEvents VideoCard_Lbl As Label
+    Friend WithEvents Whisper_Recomended_Lbl As Label
+    Friend WithEvents GraphicCardName_Lbl As Label
+    Friend WithEvents WhisperInstances_Lbl As Label
 End Class

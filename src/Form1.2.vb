@@ -37,8 +37,8 @@ Partial Public Class Form1
         ' Use Task.Run to process the files in a separate thread
         Await Task.Run(Async Function()
                            ' This loop runs on a thread-pool thread, so the controls it touches go
-                           ' through the Safe helpers or Invoke. Cancellation is checked only
-                           ' between files, so a file already started runs to the end.
+                           ' through the Safe helpers or Invoke. Cancellation is checked here
+                           ' between files, and W ends a whisper-cli that is running.
                            For Each row As DataGridViewRow In rows
                                ' Check for cancellation before processing each file
                                If cancellationToken1.IsCancellationRequested Then Exit For
@@ -62,14 +62,14 @@ Partial Public Class Form1
                                        ' Calculate percentage processed
                                        Dim percentageProcessed As Integer = CInt((currentSec / totalSec) * 100)
                                        ' Update progress bar
-                                       SafeSetProgressBarValue(percentageProcessed) ' Use SafeSetProgressBarValue for safety
+                                       Downloading.SafeSetProgressBarValue(ProgressBar1, percentageProcessed) ' Use SafeSetProgressBarValue for safety
                                    End If
                                End If
                            Next
                        End Function)
 
         ' Set progress bar value to 100 to indicate completion
-        SafeSetProgressBarValue(100)
+        Downloading.SafeSetProgressBarValue(ProgressBar1, 100)
         ' Enable the Start button
         StartBTN.Enabled = True
         ' Properly handle the MessageBox in an async context
@@ -180,7 +180,7 @@ Partial Public Class Form1
                               End Function)
     End Function
 
-    Private Async Sub DownloadAndInstallAuto_BTN_Click(sender As Object, e As EventArgs)
+    Private Async Sub DownloadAndInstallAuto_BTN_Click(sender As Object, e As EventArgs) Handles DownloadAndInstallAuto_BTN.Click
         DownloadAndInstallAuto_BTN.Enabled = False
         ' The download URL is taken from the first link of the label. The button is re-enabled on
         ' both success and failure.
@@ -193,7 +193,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Async Sub DownloadMediumModel_BTN_Click(sender As Object, e As EventArgs)
+    Private Async Sub DownloadMediumModel_BTN_Click(sender As Object, e As EventArgs) Handles DownloadMediumModel_BTN.Click
         DownloadAndInstallAuto_BTN.Enabled = False
         If Await DownloadAndExtractAsync("https://huggingface.co/ggerganov/whisper.cpp/resolve/main/ggml-medium.bin", ModelFolder, Nothing) = True Then
             MessageBox.Show(GetLocalizedString("WhisperDownloadTrue"), GetLocalizedString("Success"))
@@ -205,6 +205,183 @@ Partial Public Class Form1
 
     End Sub
 
+
+    Private Async Sub StartBTN_Click(sender As Object, e As EventArgs) Handles StartBTN.Click
+        totalSec = DataGridView1.Rows.Cast(Of DataGridViewRow)().Sum(Function(r) TimeSpanToSeconds(ParseTimeString(r.Cells("Timing").Value?.ToString())))
+        If totalSec = 0 Then totalSec = -1
+        currentSec = 0
+        ProgressBar1.Value = 0
+        Await ProcessVideoFilesAsync()
+    End Sub
+
+    Private Sub CancelBTN_Click(sender As Object, e As EventArgs) Handles CancelBTN.Click
+        cancellationTokenSource1?.Cancel()
+    End Sub
+
+    ''' <summary>
+    ''' The media's duration as ffmpeg reports it; zero when it reports none.
+    ''' </summary>
+    Public Function GetDuration(filePath As String) As TimeSpan
+        Dim info As New ProcessStartInfo(Path.GetFullPath(ffmpegExeFullPath), $"-nostdin -hide_banner -i ""{filePath}""") With {
+            .UseShellExecute = False, .RedirectStandardError = True, .CreateNoWindow = True}
+        Using process As Process = Process.Start(info)
+            Dim match = Regex.Match(process.StandardError.ReadToEnd(), "Duration: (\d+:\d+:\d+\.\d+)")
+            process.WaitForExit()
+            Return If(match.Success, TimeSpan.Parse(match.Groups(1).Value), TimeSpan.Zero)
+        End Using
+    End Function
+
+    Public Function ParseTimeString(text As String) As TimeSpan
+        Dim result As TimeSpan
+        TimeSpan.TryParse(text, result)
+        Return result
+    End Function
+
+    Public Function TimeSpanToSeconds(time As TimeSpan) As Double
+        Return time.TotalSeconds
+    End Function
+
+    ''' <summary>
+    ''' ffmpeg writes the sound as the 16 kHz mono WAV that whisper-cli reads.
+    ''' </summary>
+    Public Function ExtractAudioFromVideo(videoPath As String, outputAudio As String) As Boolean
+        Return W(ffmpegExeFullPath, $"-nostdin -hide_banner -y -i ""{videoPath}"" -vn -ar 16000 -ac 1 -c:a pcm_s16le ""{outputAudio}""",
+                 RichTextBox1, CancellationToken.None, False) = 0 AndAlso File.Exists(outputAudio)
+    End Function
+
+    ''' <summary>
+    ''' whisper-cli's arguments for the row's file, also shown in ExampleCommand_TB. Without a row
+    ''' they are an example for a file named "input".
+    ''' </summary>
+    Public Function GenerateWhisperCommand(selectedModel As ModelRow, row As DataGridViewRow) As String
+        Dim filePath As String = If(row?.Cells("FilePath").Value?.ToString(), "input")
+        Dim outputFolder As String = If(SameInput.Checked, Path.GetDirectoryName(filePath), OutputFolder_TB.Text)
+        Dim command As String = $"-m ""{selectedModel.PathTextBox?.Text}"" -f ""audio.wav"" -l {LangWhisper_Combo.Text}"
+        For Each formatBox In {otxt_CB, ovtt_CB, osrt_CB, olrc_CB, ocsv_CB, oj_CB}
+            ' otxt_CB gives -otxt, oj_CB gives -oj.
+            If formatBox.Checked Then command &= " -" & formatBox.Name.Replace("_CB", "")
+        Next
+        command &= $" -of ""{Path.Combine(outputFolder, Path.GetFileNameWithoutExtension(filePath))}"" {UserDefCommand_TB.Text}"
+        ExampleCommand_TB.Text = $"{WhisperExe} {command}"
+        Return command.Trim()
+    End Function
+
+    Private Sub WhisperSettings_Changed(sender As Object, e As EventArgs) Handles otxt_CB.CheckedChanged, ovtt_CB.CheckedChanged, osrt_CB.CheckedChanged,
+            olrc_CB.CheckedChanged, ocsv_CB.CheckedChanged, oj_CB.CheckedChanged, LangWhisper_Combo.SelectedIndexChanged, UserDefCommand_TB.TextChanged,
+            SameInput.CheckedChanged, OutputFolder_TB.TextChanged, Preferred_model_Combo.SelectedIndexChanged
+        Dim selectedModel As ModelRow = Nothing
+        modelRows.TryGetValue(Preferred_model_Combo.Text, selectedModel)
+        GenerateWhisperCommand(selectedModel, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Runs exe, writing its output line by line into box (emptied first when replace), and
+    ''' returns its exit code when it ends, -1 when it cannot start. A cancelled token ends it.
+    ''' </summary>
+    Public Function W(exe As String, arguments As String, box As RichTextBox, token As CancellationToken, replace As Boolean) As Integer
+        If replace Then SetTextSafe("", box)
+        Try
+            Using process As New Process()
+                ' A full path, as Mono starts a relative one only when it has the run bit.
+                process.StartInfo = New ProcessStartInfo(Path.GetFullPath(exe), arguments) With {
+                    .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True}
+                AddHandler process.OutputDataReceived, Sub(s, e) If e.Data IsNot Nothing Then AppendTextSafe(box, e.Data, False)
+                AddHandler process.ErrorDataReceived, Sub(s, e) If e.Data IsNot Nothing Then AppendTextSafe(box, e.Data, False)
+                process.Start()
+                process.BeginOutputReadLine()
+                process.BeginErrorReadLine()
+                Using token.Register(Sub() process.Kill())
+                    process.WaitForExit()
+                End Using
+                Return process.ExitCode
+            End Using
+        Catch ex As Exception
+            AppendTextSafe(box, ex.Message, False)
+            Return -1
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The latest release of owner/repo from GitHub's API; its assets only when withAssets.
+    ''' </summary>
+    Public Shared Async Function GetLatestReleaseInfo(owner As String, repo As String, withAssets As Boolean) As Task(Of GitHubRelease)
+        Using client As New HttpClient()
+            client.DefaultRequestHeaders.UserAgent.ParseAdd("WhisperCublasDesktop")
+            Using json = JsonDocument.Parse(Await client.GetStringAsync($"https://api.github.com/repos/{owner}/{repo}/releases/latest"))
+                Dim root = json.RootElement
+                Dim release As New GitHubRelease With {.TagName = root.GetProperty("tag_name").GetString(),
+                    .Name = root.GetProperty("name").GetString(), .PublishedAt = root.GetProperty("published_at").GetDateTime()}
+                If withAssets Then
+                    release.Assets = root.GetProperty("assets").EnumerateArray().Select(Function(a) New GitHubAsset With {
+                        .Name = a.GetProperty("name").GetString(), .DownloadUrl = a.GetProperty("browser_download_url").GetString()}).ToList()
+                End If
+                Return release
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The graphics cards' names from WMI; "-" where WMI is missing (Mono throws NotImplementedException).
+    ''' </summary>
+    Public Shared Function GetGraphicsCardName() As String
+        Try
+            Using searcher As New ManagementObjectSearcher("SELECT Name FROM Win32_VideoController")
+                Return String.Join(", ", searcher.Get().Cast(Of ManagementObject)().Select(Function(m) m("Name")?.ToString()))
+            End Using
+        Catch ex As Exception
+            Return "-"
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The name and URL of the release's x64 build for the card (this machine's when Nothing):
+    ''' the newest cuBLAS build for NVIDIA, else the CPU build.
+    ''' </summary>
+    Public Shared Function GetWhisperCppBuild(release As GitHubRelease, Optional card As String = Nothing) As Tuple(Of String, String)
+        If card Is Nothing Then card = GetGraphicsCardName()
+        Dim builds = release.Assets.Where(Function(a) a.Name.EndsWith("-x64.zip", StringComparison.OrdinalIgnoreCase))
+        Dim build = If(card.IndexOf("NVIDIA", StringComparison.OrdinalIgnoreCase) >= 0,
+                       builds.Where(Function(a) a.Name.Contains("cublas")).OrderByDescending(Function(a) a.Name).FirstOrDefault(),
+                       builds.FirstOrDefault(Function(a) a.Name.StartsWith("whisper-bin")))
+        Return Tuple.Create(build.Name, build.DownloadUrl)
+    End Function
+
+    ''' <summary>
+    ''' Downloads url into folder, with progress on PB when one is given. A .zip is extracted into
+    ''' a subfolder named after it, any other file is kept as it is. False on failure.
+    ''' </summary>
+    Public Shared Async Function DownloadAndExtractAsync(url As String, folder As String, PB As ProgressBar) As Task(Of Boolean)
+        Try
+            Dim fileName = Path.GetFileName(New Uri(url).LocalPath)
+            Dim target = Path.Combine(folder, fileName)
+            Directory.CreateDirectory(folder)
+            Using client As New HttpClient(), response = Await client.GetAsync(url, HttpCompletionOption.ResponseHeadersRead)
+                response.EnsureSuccessStatusCode()
+                Dim total = response.Content.Headers.ContentLength.GetValueOrDefault()
+                Using input = Await response.Content.ReadAsStreamAsync(), output = File.Create(target)
+                    Dim buffer(81919) As Byte
+                    Dim done As Long = 0
+                    Dim read = Await input.ReadAsync(buffer, 0, buffer.Length)
+                    Do While read > 0
+                        Await output.WriteAsync(buffer, 0, read)
+                        done += read
+                        If PB IsNot Nothing AndAlso total > 0 Then Downloading.SafeSetProgressBarValue(PB, CInt(done * 100 \ total))
+                        read = Await input.ReadAsync(buffer, 0, buffer.Length)
+                    Loop
+                End Using
+            End Using
+            If fileName.EndsWith(".zip", StringComparison.OrdinalIgnoreCase) Then
+                Dim subfolder = Path.Combine(folder, Path.GetFileNameWithoutExtension(fileName))
+                If Directory.Exists(subfolder) Then Directory.Delete(subfolder, True)
+                ZipFile.ExtractToDirectory(target, subfolder)
+                File.Delete(target)
+            End If
+            If PB IsNot Nothing Then Downloading.SafeSetProgressBarValue(PB, 100)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 
     Public Structure ModelRow
         Public ModelTextBox As TextBox

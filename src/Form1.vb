@@ -30,6 +30,14 @@ Partial Public Class Form1
 
     Friend WithEvents WhisperInstances_Combo As ComboBox
 
+    Dim cancellationTokenSource1 As CancellationTokenSource
+    ''' <summary>
+    ''' Seconds of media in the run and seconds done; totalSec -1 switches the progress off.
+    ''' </summary>
+    Dim totalSec As Double = -1
+    Dim currentSec As Double
+    Private Shared ReadOnly WhisperLanguages As String() = {"auto", "en", "zh", "de", "es", "ru", "ko", "fr", "ja", "pt", "tr", "pl", "ca", "nl", "ar", "sv", "it", "id", "hi", "fi", "vi", "he", "uk", "el", "ms", "cs", "ro", "da", "hu", "ta", "no", "th", "ur", "hr", "bg", "lt", "la", "mi", "ml", "cy", "sk", "te", "fa", "lv", "bn", "sr", "az", "sl", "kn", "et", "mk", "br", "eu", "is", "hy", "ne", "mn", "bs", "kk", "sq", "sw", "gl", "mr", "pa", "si", "km", "sn", "yo", "so", "af", "oc", "ka", "be", "tg", "sd", "gu", "am", "yi", "lo", "uz", "fo", "ht", "ps", "tk", "nn", "mt", "sa", "lb", "my", "bo", "tl", "mg", "as", "tt", "haw", "ln", "ha", "ba", "jw", "su", "yue"}
+
     Sub ReadModelsFromFolder()
         Dim matchingFiles = GetFilesByExtension(ModelFolder, ".bin")
         For Each matchingFile In matchingFiles
@@ -269,6 +277,8 @@ Partial Public Class Form1
         If String.IsNullOrWhiteSpace(path) Then Return ""
 
         Dim targetFolder As String = "Whisper\"
+        ' Mono gives "/" as the separator.
+        path = path.Replace("/", "\")
         Dim startIndex As Integer = path.IndexOf(targetFolder, StringComparison.OrdinalIgnoreCase)
 
         ' Если "Whisper\" не найдена, возвращаем пустую строку
@@ -481,7 +491,7 @@ Partial Public Class Form1
         UpdateColumnWidth(TableLayoutPanel8, 0)
     End Sub
 
-    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Обработка нажатий для горячих клавиш
         If e.Control AndAlso e.Shift AndAlso e.KeyCode = Keys.G Then
             ' Ctrl+Shift+G - показать сообщение о подготовке к генерации
@@ -493,7 +503,7 @@ Partial Public Class Form1
     ''' Runs on KeyUp rather than KeyDown, so holding the keys does not repeat the generation
     ''' through key auto-repeat.
     ''' </summary>
-    Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub Form1_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         ' Обработка отпускания клавиш
         If e.Control AndAlso e.Shift AndAlso e.KeyCode = Keys.L Then
             ' Ctrl+Shift+L - генерация JSON
@@ -570,7 +580,7 @@ Partial Public Class Form1
                 ' InStr is 1-based, so 1 means the path starts with "Models\". Paths from
                 ' ReadModelsFromFolder are relative ("Models\a.bin") and get AutoScan. Paths
                 ' picked in the dialog are full paths and get Manual load.
-                If InStr(modelpath, "Models\") = 1 Then
+                If InStr(modelpath.Replace("/", "\"), "Models\") = 1 Then
                     ModelStatus = "AutoScan"
                 Else
                     ModelStatus = "Manual load"
@@ -780,5 +790,194 @@ Partial Public Class Form1
 
     End Sub
 
+    Public Sub New()
+        modelRows = New Dictionary(Of String, ModelRow)
+        InitializeComponent()
+        ExcludeTranslation = New List(Of Control) From {StatusLbl, GraphicCardName_Lbl, Whisper_Name_Lbl}
+        enLangDict = New Dictionary(Of String, String) From {
+            {"Browse", "Browse"}, {"Cancel", "Cancel"}, {"Clone", "Clone"}, {"Remove", "Remove"}, {"Download", "Download"},
+            {"DownloadingSuccess", "Downloading finished."}, {"Error", "Error"}, {"Success", "Success"},
+            {"Error_initializing_translations", "Error initializing translations: "}, {"Error_processing_line", "Error processing line "},
+            {"Failed_to_extract_audio", "Failed to extract audio: "}, {"File_not_found", "File not found: "},
+            {"FileName", "File Name"}, {"FilePath", "File Path"}, {"Model", "Model"}, {"Video_duration", "Video duration"},
+            {"Found", "Found"}, {"NotFound", "Not found"}, {"WhisperStateTXT", "Whisper State:"}, {"ffmpegStateTXT", "ffmpeg State:"},
+            {"ModelStateTXT", "Model State:"}, {"RestartApp", "Restart Program"},
+            {"Program_requirements", "The program needs Whisper (whisper-cli.exe), ffmpeg (ffmpeg.exe) and at least one GGML model (a .bin file in the Models folder). Download fetches what is missing; then restart the program."},
+            {"No_data_To_processing", "No files to process."}, {"Processing_completed", "Processing completed."},
+            {"Path_not_exist", "Path does not exist: "}, {"Repeat_model", "This model is already loaded: <"},
+            {"WhisperDownloadTrue", "Download completed."}, {"WhisperDownloadFalse", "Download failed."}}
+    End Sub
 
+    Private Async Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        SettingsManager.Load()
+        SetupForm()
+        Dim check = CheckFiles()
+        AppendTextSafe(RichTextBox1, check.Text, False)
+        If Not check.Result Then
+            Using dialog As New Downloading With {.CheckResult = check, .translations = translations, .enLangDict = enLangDict, .currentLanguage = currentLanguage,
+                                                  .WhisperFolder = WhisperFolder, .ffmpegFolder = ffmpegFolder, .ModelFolder = ModelFolder}
+                If dialog.ShowDialog(Me) = DialogResult.Yes Then
+                    Application.Restart()
+                    Return
+                End If
+            End Using
+        End If
+        If Directory.Exists(ModelFolder) Then ReadModelsFromFolder()
+        LangWhisper_Combo.Items.AddRange(WhisperLanguages)
+        For Each ctrl In SavedControls(Me)
+            Dim state = SettingsManager.GetControlValue(ctrl.Name)
+            If state Is Nothing Then Continue For
+            If TypeOf ctrl Is CheckBox Then
+                CType(ctrl, CheckBox).Checked = CBool(state.Value.ToString())
+            Else
+                ctrl.Text = state.Value.ToString()
+            End If
+        Next
+        If LangWhisper_Combo.SelectedIndex = -1 Then LangWhisper_Combo.SelectedIndex = 0
+        If WhisperExeFullPath <> "" Then W(WhisperExeFullPath, "-h", RichTextBox2, CancellationToken.None, True)
+        Dim card = GetGraphicsCardName()
+        GraphicCardName_Lbl.Text = card
+        Try
+            Dim build = GetWhisperCppBuild(Await GetLatestReleaseInfo("ggml-org", "whisper.cpp", True), card)
+            Whisper_Name_Lbl.Text = build.Item1
+            Whisper_Name_Lbl.Links.Clear()
+            Whisper_Name_Lbl.Links.Add(0, build.Item1.Length, build.Item2)
+        Catch ex As Exception
+            AppendTextSafe(RichTextBox1, ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        SettingsManager.Settings.Controls = SavedControls(Me).Select(Function(c) New ControlState With {
+            .Name = c.Name, .Value = If(TypeOf c Is CheckBox, CObj(CType(c, CheckBox).Checked), c.Text)}).ToList()
+        SettingsManager.Save()
+    End Sub
+
+    ''' <summary>
+    ''' The named text boxes, check boxes and combo boxes, whose states are saved.
+    ''' </summary>
+    Private Iterator Function SavedControls(parent As Control) As IEnumerable(Of Control)
+        For Each ctrl As Control In parent.Controls
+            If ctrl.Name <> "" AndAlso (TypeOf ctrl Is TextBox OrElse TypeOf ctrl Is CheckBox OrElse TypeOf ctrl Is ComboBox) Then Yield ctrl
+            For Each child In SavedControls(ctrl)
+                Yield child
+            Next
+        Next
+    End Function
+
+    Private Sub UI_Lang_Combo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles UI_Lang_Combo.SelectedIndexChanged
+        currentLanguage = UI_Lang_Combo.Text
+        UpdateLanguage()
+    End Sub
+
+    Private Sub WhisperInstances_Combo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles WhisperInstances_Combo.SelectedIndexChanged
+        If ListOfWhispers IsNot Nothing AndAlso ListOfWhispers.ContainsKey(WhisperInstances_Combo.Text) Then WhisperExeFullPath = ListOfWhispers(WhisperInstances_Combo.Text)
+    End Sub
+
+    Public Function GetLocalizedString(key As String) As String
+        Return Downloading.GetLocalizedString(key, translations, currentLanguage, enLangDict)
+    End Function
+
+    ''' <summary>
+    ''' Adds a line to box from any thread; replace puts it in place of the box's text.
+    ''' </summary>
+    Public Sub AppendTextSafe(box As RichTextBox, text As String, replace As Boolean)
+        If box.InvokeRequired Then
+            box.BeginInvoke(New Action(Sub() AppendTextSafe(box, text, replace)))
+        ElseIf replace Then
+            box.Text = text & vbLf
+        Else
+            box.AppendText(text & vbLf)
+        End If
+    End Sub
+
+    Public Sub SetTextSafe(text As String, ctrl As Control)
+        If ctrl.InvokeRequired Then
+            ctrl.BeginInvoke(New Action(Sub() SetTextSafe(text, ctrl)))
+        Else
+            ctrl.Text = text
+        End If
+    End Sub
+
+    Public Sub ScrollToEnd(box As RichTextBox)
+        box.SelectionStart = box.TextLength
+        box.ScrollToCaret()
+    End Sub
+
+    Public Sub DeleteLocalFile(filePath As String)
+        If File.Exists(filePath) Then File.Delete(filePath)
+    End Sub
+
+    ''' <summary>
+    ''' The preferred model combo and the grid's Model column offer modelRows' keys; the preferred
+    ''' model stays chosen while it is there, else the first one is.
+    ''' </summary>
+    Public Sub UpdateComboBoxItems()
+        Dim preferred = Preferred_model_Combo.Text
+        Preferred_model_Combo.Items.Clear()
+        Model.Items.Clear()
+        For Each key In modelRows.Keys
+            Preferred_model_Combo.Items.Add(key)
+            Model.Items.Add(key)
+        Next
+        Preferred_model_Combo.SelectedItem = If(modelRows.ContainsKey(preferred), preferred, modelRows.Keys.FirstOrDefault())
+    End Sub
+
+    ''' <summary>
+    ''' Makes the column as wide as the widest text of its controls.
+    ''' </summary>
+    Public Sub UpdateColumnWidth(panel As TableLayoutPanel, column As Integer)
+        Dim width As Integer = 0
+        For Each ctrl As Control In panel.Controls
+            If panel.GetColumn(ctrl) = column Then width = Math.Max(width, TextRenderer.MeasureText(ctrl.Text, ctrl.Font).Width + ctrl.Margin.Horizontal + 24)
+        Next
+        panel.ColumnStyles(column) = New ColumnStyle(SizeType.Absolute, width)
+    End Sub
+
+    Private Sub BrowseOutput_BTN_Click(sender As Object, e As EventArgs) Handles BrowseOutput_BTN.Click
+        Using dialog As New FolderBrowserDialog()
+            If dialog.ShowDialog() = DialogResult.OK Then OutputFolder_TB.Text = dialog.SelectedPath
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The grid's buttons: Browse replaces the row's file, Clone copies the row below it, Remove deletes it.
+    ''' </summary>
+    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
+        If e.RowIndex < 0 Then Return
+        Dim row = DataGridView1.Rows(e.RowIndex)
+        Select Case DataGridView1.Columns(e.ColumnIndex).Name
+            Case BrowseBTN.Name
+                Dim file = OpenFileDialog(, row.Cells("FilePath").Value?.ToString())
+                If FileExists(file) Then
+                    row.Cells("FileName").Value = Path.GetFileName(file)
+                    row.Cells("FilePath").Value = file
+                    row.Cells("Timing").Value = GetDuration(file).ToString()
+                End If
+            Case CloneBTN.Name
+                DataGridView1.Rows.Insert(e.RowIndex + 1, row.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value).ToArray())
+            Case RemoveBTN.Name
+                DataGridView1.Rows.RemoveAt(e.RowIndex)
+        End Select
+    End Sub
+
+    Private Sub OpenModelsFolder_BTN_Click(sender As Object, e As EventArgs) Handles OpenModelsFolder_BTN.Click
+        Process.Start(Path.GetFullPath(ModelFolder))
+    End Sub
+
+    Private Sub OpenWhisperFolder_BTN_Click(sender As Object, e As EventArgs) Handles OpenWhisperFolder_BTN.Click
+        Process.Start(Path.GetFullPath(WhisperFolder))
+    End Sub
+
+    Private Sub DownloadGGML_BTN_Click(sender As Object, e As EventArgs) Handles DownloadGGML_BTN.Click
+        Process.Start("https://huggingface.co/ggerganov/whisper.cpp/tree/main")
+    End Sub
+
+    Private Sub OpenWhisperGitHub_BTN_Click(sender As Object, e As EventArgs) Handles OpenWhisperGitHub_BTN.Click
+        Process.Start("https://github.com/ggml-org/whisper.cpp")
+    End Sub
+
+    Private Sub Whisper_Name_Lbl_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles Whisper_Name_Lbl.LinkClicked
+        Process.Start(e.Link.LinkData.ToString())
+    End Sub
 End Class
