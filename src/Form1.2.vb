@@ -261,9 +261,9 @@ Partial Public Class Form1
             ' otxt_CB gives -otxt, oj_CB gives -oj.
             If formatBox.Checked Then command &= " -" & formatBox.Name.Replace("_CB", "")
         Next
-        command &= $" -of ""{Path.Combine(outputFolder, Path.GetFileNameWithoutExtension(filePath))}"" {UserDefCommand_TB.Text}"
+        command = $"{command} -of ""{Path.Combine(outputFolder, Path.GetFileNameWithoutExtension(filePath))}"" {UserDefCommand_TB.Text}".Trim()
         ExampleCommand_TB.Text = $"{WhisperExe} {command}"
-        Return command.Trim()
+        Return command
     End Function
 
     Private Sub WhisperSettings_Changed(sender As Object, e As EventArgs) Handles otxt_CB.CheckedChanged, ovtt_CB.CheckedChanged, osrt_CB.CheckedChanged,

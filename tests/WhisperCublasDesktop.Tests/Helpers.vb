@@ -53,6 +53,7 @@ Public Module Helpers
         Form1.currentLanguage = Nothing
         SettingsManager.Settings = New AppSettings()
         Messages.Clear()
+        FilesToPick.Clear()
         DownloadDialog = Nothing
         answerer?.Dispose()
         answerer = New Windows.Forms.Timer With {.Interval = 50}
