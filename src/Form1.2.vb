@@ -208,6 +208,7 @@ Partial Public Class Form1
 
     Private Async Sub StartBTN_Click(sender As Object, e As EventArgs) Handles StartBTN.Click
         totalSec = DataGridView1.Rows.Cast(Of DataGridViewRow)().Sum(Function(r) TimeSpanToSeconds(ParseTimeString(r.Cells("Timing").Value?.ToString())))
+        ' Without a known duration the progress stays off.
         If totalSec = 0 Then totalSec = -1
         currentSec = 0
         ProgressBar1.Value = 0
@@ -219,16 +220,20 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The media's duration as ffmpeg reports it; zero when it reports none.
+    ''' The media's duration as ffmpeg reports it; zero when it reports none or cannot run.
     ''' </summary>
     Public Function GetDuration(filePath As String) As TimeSpan
-        Dim info As New ProcessStartInfo(Path.GetFullPath(ffmpegExeFullPath), $"-nostdin -hide_banner -i ""{filePath}""") With {
-            .UseShellExecute = False, .RedirectStandardError = True, .CreateNoWindow = True}
-        Using process As Process = Process.Start(info)
-            Dim match = Regex.Match(process.StandardError.ReadToEnd(), "Duration: (\d+:\d+:\d+\.\d+)")
-            process.WaitForExit()
-            Return If(match.Success, TimeSpan.Parse(match.Groups(1).Value), TimeSpan.Zero)
-        End Using
+        Try
+            Dim info As New ProcessStartInfo(Path.GetFullPath(ffmpegExeFullPath), $"-nostdin -hide_banner -i ""{filePath}""") With {
+                .UseShellExecute = False, .RedirectStandardError = True, .CreateNoWindow = True}
+            Using process As Process = Process.Start(info)
+                Dim match = Regex.Match(process.StandardError.ReadToEnd(), "Duration: (\d+:\d+:\d+\.\d+)")
+                process.WaitForExit()
+                Return If(match.Success, TimeSpan.Parse(match.Groups(1).Value), TimeSpan.Zero)
+            End Using
+        Catch ex As Exception
+            Return TimeSpan.Zero
+        End Try
     End Function
 
     Public Function ParseTimeString(text As String) As TimeSpan
@@ -275,11 +280,12 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Runs exe, writing its output line by line into box (emptied first when replace), and
-    ''' returns its exit code when it ends, -1 when it cannot start. A cancelled token ends it.
+    ''' Runs exe, writing the command and then its output line by line into box (in place of the
+    ''' box's text when replace), and returns its exit code when it ends, -1 when it cannot start.
+    ''' A cancelled token ends it.
     ''' </summary>
     Public Function W(exe As String, arguments As String, box As RichTextBox, token As CancellationToken, replace As Boolean) As Integer
-        If replace Then SetTextSafe("", box)
+        AppendTextSafe(box, $"{Path.GetFileName(exe)} {arguments}", replace)
         Try
             Using process As New Process()
                 ' A full path, as Mono starts a relative one only when it has the run bit.
@@ -290,7 +296,7 @@ Partial Public Class Form1
                 process.Start()
                 process.BeginOutputReadLine()
                 process.BeginErrorReadLine()
-                Using token.Register(Sub() process.Kill())
+                Using token.Register(Sub() If Not process.HasExited Then process.Kill())
                     process.WaitForExit()
                 End Using
                 Return process.ExitCode

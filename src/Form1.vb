@@ -879,14 +879,13 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Adds a line to box from any thread; replace puts it in place of the box's text.
+    ''' Adds a line to box from any thread; replace empties the box first.
     ''' </summary>
     Public Sub AppendTextSafe(box As RichTextBox, text As String, replace As Boolean)
         If box.InvokeRequired Then
             box.BeginInvoke(New Action(Sub() AppendTextSafe(box, text, replace)))
-        ElseIf replace Then
-            box.Text = text & vbLf
         Else
+            If replace Then box.Clear()
             box.AppendText(text & vbLf)
         End If
     End Sub

@@ -13,6 +13,12 @@ Public Module Helpers
     Public DownloadDialog As Downloading
     Private answerer As Windows.Forms.Timer
 
+    Sub New()
+        ' Mono's file dialog opens in the folder that it remembers; one that is gone makes it show a
+        ' message box in the middle of an answer, so it starts afresh.
+        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "mwf_config"))
+    End Sub
+
     Public Function NewFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), "wcd-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)

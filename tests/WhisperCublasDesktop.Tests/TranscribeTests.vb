@@ -46,14 +46,23 @@ Public Class TranscribeTests
         form.Close()
     End Sub
 
-    <Fact>
-    Public Sub MissingFileIsReportedAndTheNextRowStillRuns()
-        Dim folder = LaidOutFolder()
+    ''' <summary>
+    ''' A form whose one row, a file of 1 s, is to be transcribed into a .txt beside it.
+    ''' </summary>
+    Private Shared Function FormWithOneFile() As Form1
+        LaidOutFolder()
         Dim form = OpenForm()
         form.SameInput.Checked = True
         form.otxt_CB.Checked = True
-        form.DataGridView1.Rows.Add("gone.wav", Path.Combine(folder, "gone.wav"), "Models/ggml-test.bin", "00:00:01")
         form.DataGridView1.Rows.Add("here.wav", MakeMedia("here.wav", 1), "Models/ggml-test.bin", "00:00:01")
+        Return form
+    End Function
+
+    <Fact>
+    Public Sub MissingFileIsReportedAndTheNextRowStillRuns()
+        Dim form = FormWithOneFile()
+        Dim folder = Environment.CurrentDirectory
+        form.DataGridView1.Rows.Insert(0, "gone.wav", Path.Combine(folder, "gone.wav"), "Models/ggml-test.bin", "00:00:01")
         form.StartBTN.PerformClick()
         Pump(Function() Messages.Contains("Processing completed."))
         Assert.Contains("File not found: " & Path.Combine(folder, "gone.wav"), form.RichTextBox1.Text)
@@ -63,15 +72,11 @@ Public Class TranscribeTests
 
     <Fact>
     Public Sub CancelStopsTheRunAndEndsARunningTool()
-        Dim folder = LaidOutFolder()
-        Dim form = OpenForm()
-        form.SameInput.Checked = True
-        form.otxt_CB.Checked = True
-        form.DataGridView1.Rows.Add("here.wav", MakeMedia("here.wav", 1), "Models/ggml-test.bin", "00:00:01")
+        Dim form = FormWithOneFile()
         form.StartBTN.PerformClick()
         form.CancelBTN.PerformClick()
         Pump(Function() Messages.Contains("Processing completed."))
-        Assert.False(File.Exists(Path.Combine(folder, "here.txt")))
+        Assert.False(File.Exists("here.txt"))
 
         Dim cancel As New CancellationTokenSource(300)
         Dim watch = Stopwatch.StartNew()
