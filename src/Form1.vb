@@ -813,15 +813,6 @@ Partial Public Class Form1
         SetupForm()
         Dim check = CheckFiles()
         AppendTextSafe(RichTextBox1, check.Text, False)
-        If Not check.Result Then
-            Using dialog As New Downloading With {.CheckResult = check, .translations = translations, .enLangDict = enLangDict, .currentLanguage = currentLanguage,
-                                                  .WhisperFolder = WhisperFolder, .ffmpegFolder = ffmpegFolder, .ModelFolder = ModelFolder}
-                If dialog.ShowDialog(Me) = DialogResult.Yes Then
-                    Application.Restart()
-                    Return
-                End If
-            End Using
-        End If
         If Directory.Exists(ModelFolder) Then ReadModelsFromFolder()
         LangWhisper_Combo.Items.AddRange(WhisperLanguages)
         For Each ctrl In SavedControls(Me)
@@ -834,6 +825,16 @@ Partial Public Class Form1
             End If
         Next
         If LangWhisper_Combo.SelectedIndex = -1 Then LangWhisper_Combo.SelectedIndex = 0
+        ' After the saved states are back, so that a restart saves them again on closing.
+        If Not check.Result Then
+            Using dialog As New Downloading With {.CheckResult = check, .translations = translations, .enLangDict = enLangDict, .currentLanguage = currentLanguage,
+                                                  .WhisperFolder = WhisperFolder, .ffmpegFolder = ffmpegFolder, .ModelFolder = ModelFolder}
+                If dialog.ShowDialog(Me) = DialogResult.Yes Then
+                    Application.Restart()
+                    Return
+                End If
+            End Using
+        End If
         If WhisperExeFullPath <> "" Then W(WhisperExeFullPath, "-h", RichTextBox2, CancellationToken.None, True)
         Dim card = GetGraphicsCardName()
         GraphicCardName_Lbl.Text = card
