@@ -75,7 +75,7 @@ Public Module Helpers
     Public Sub Pump(condition As Func(Of Boolean), Optional seconds As Integer = 60)
         Dim deadline = DateTime.Now.AddSeconds(seconds)
         Do Until condition()
-            If DateTime.Now > deadline Then Throw New TimeoutException("condition not met" & String.Join("|", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & String.Join("/", Controls(f).OfType(Of RichTextBox).Select(Function(r) r.Text)))))
+            If DateTime.Now > deadline Then Throw New TimeoutException("condition not met; the open forms' text boxes: " & String.Join("|", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & String.Join("/", Controls(f).OfType(Of RichTextBox).Select(Function(r) r.Text)))))
             Application.DoEvents()
             Thread.Sleep(10)
         Loop
