@@ -160,7 +160,7 @@ Public Class Downloading
             MsgBox(GetLocalizedString("DownloadingSuccess"), MsgBoxStyle.ApplicationModal, GetLocalizedString("Success"))
         Else
             Download_BTN.Enabled = True
-            MsgBox(GetLocalizedString("DownloadingSuccess"), MsgBoxStyle.ApplicationModal, GetLocalizedString("Success"))
+            MsgBox(GetLocalizedString("WhisperDownloadFalse"), MsgBoxStyle.ApplicationModal, GetLocalizedString("Error"))
         End If
     End Sub
 End Class

@@ -68,13 +68,15 @@ Partial Public Class Form1
                            Next
                        End Function)
 
-        ' Set progress bar value to 100 to indicate completion
-        Downloading.SafeSetProgressBarValue(ProgressBar1, 100)
+        ' Set progress bar value to 100 to indicate completion; a cancelled run did not complete
+        If Not cancellationToken1.IsCancellationRequested Then Downloading.SafeSetProgressBarValue(ProgressBar1, 100)
         ' Enable the Start button
         StartBTN.Enabled = True
         ' Properly handle the MessageBox in an async context
-        MessageBox.Show(GetLocalizedString("Processing_completed"), GetLocalizedString("Success"))
-        AppendTextSafe(RichTextBox1, GetLocalizedString("Processing_completed"), False)
+        If Not cancellationToken1.IsCancellationRequested Then
+            MessageBox.Show(GetLocalizedString("Processing_completed"), GetLocalizedString("Success"))
+            AppendTextSafe(RichTextBox1, GetLocalizedString("Processing_completed"), False)
+        End If
         ' A totalSec of -1 turns off per-file percentage updates until something sets totalSec
         ' again.
         totalSec = -1
@@ -194,13 +196,13 @@ Partial Public Class Form1
 
     End Sub
     Private Async Sub DownloadMediumModel_BTN_Click(sender As Object, e As EventArgs) Handles DownloadMediumModel_BTN.Click
-        DownloadAndInstallAuto_BTN.Enabled = False
+        DownloadMediumModel_BTN.Enabled = False
         If Await DownloadAndExtractAsync("https://huggingface.co/ggerganov/whisper.cpp/resolve/main/ggml-medium.bin", ModelFolder, Nothing) = True Then
             MessageBox.Show(GetLocalizedString("WhisperDownloadTrue"), GetLocalizedString("Success"))
-            DownloadAndInstallAuto_BTN.Enabled = True
+            DownloadMediumModel_BTN.Enabled = True
         Else
             MessageBox.Show(GetLocalizedString("WhisperDownloadFalse"), GetLocalizedString("Error"))
-            DownloadAndInstallAuto_BTN.Enabled = True
+            DownloadMediumModel_BTN.Enabled = True
         End If
 
     End Sub

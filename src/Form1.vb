@@ -250,10 +250,9 @@ Partial Public Class Form1
                 Dim item As String
                 For Each file As String In files
                     item = ExtractFolderAfterWhisper(file)
-                    ' Add throws on a repeated key, which the Catch turns into Nothing. Two
-                    ' matches under the same first subfolder, or two ffmpeg copies whose paths
-                    ' lack "Whisper\" (both keyed ""), lose the whole result. Combo items added
-                    ' before the throw stay.
+                    ' Two matches under the same first subfolder, or two ffmpeg copies whose paths
+                    ' lack "Whisper\" (both keyed ""), share a key: the first one found is kept.
+                    If Whispers.ContainsKey(item) Then Continue For
                     Whispers.Add(item, file)
                     WhisperInstances_Combo.Items.Add(item)
                 Next
@@ -612,6 +611,9 @@ Partial Public Class Form1
                     cell.Text = newRow.ModelTextBox.Text
                     cell1.Text = newRow.PathTextBox.Text
                     cell2.Text = newRow.StatusLabel.Text
+                    ' The row keeps its visible controls, which RemoveRow later disposes
+                    newRow = New ModelRow With {.ModelTextBox = cell, .PathTextBox = cell1, .StatusLabel = cell2,
+                        .BrowseButton = TableLayoutPanel4.GetControlFromPosition(3, replaceNUM), .RemoveButton = TableLayoutPanel4.GetControlFromPosition(4, replaceNUM)}
                 End If
 
                 modelRows.Add(modelpath, newRow)
@@ -678,8 +680,8 @@ Partial Public Class Form1
         Dim key As String = FindKeyByRowIndex(rowIndex)
 
         If Not String.IsNullOrEmpty(key) AndAlso Not String.IsNullOrEmpty(result) Then
-            ' Удаляем старую строку
-            modelRows.Remove(key)
+            ' Удаляем старую строку; a model listed in another row is refused and this row keeps its key
+            If result = key OrElse Not modelRows.ContainsKey(result) Then modelRows.Remove(key)
             AddNewModelRow(result, rowIndex)
         End If
     End Sub

@@ -1,5 +1,9 @@
 Imports System.IO.Compression
 Imports System.Net
+Imports System.Net.Security
+Imports System.Net.Sockets
+Imports System.Security.Cryptography.X509Certificates
+Imports System.Text
 
 Public Class DownloadTests
     ''' <summary>
@@ -28,6 +32,74 @@ Public Class DownloadTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             listener.Close()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Stands in for GitHub and Hugging Face: an HTTPS proxy on 127.0.0.1, set in https_proxy until
+    ''' disposed, that answers each tunnel itself with a certificate that this user's Mono trusts
+    ''' meanwhile: the body for a path that ends with pathEnd, 404 for any other.
+    ''' </summary>
+    Private NotInheritable Class HostsProxy
+        Implements IDisposable
+        Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
+        Private ReadOnly trusted As String
+
+        Public Sub New(pathEnd As String, body As String)
+            OpenSsl("req -x509 -newkey rsa:2048 -nodes -days 1 -subj /CN=api.github.com -addext subjectAltName=DNS:api.github.com,DNS:github.com,DNS:huggingface.co -keyout tls.key -out tls.pem")
+            OpenSsl("pkcs12 -export -in tls.pem -inkey tls.key -out tls.pfx -passout pass: -certpbe PBE-SHA1-3DES -keypbe PBE-SHA1-3DES -macalg sha1")
+            Dim store = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono", "new-certs", "Trust")
+            Directory.CreateDirectory(store)
+            trusted = Path.Combine(store, OpenSsl("x509 -in tls.pem -noout -subject_hash").Trim() & ".0")
+            File.Copy("tls.pem", trusted, True)
+            Dim certificate As New X509Certificate2(Path.GetFullPath("tls.pfx"), "")
+            listener.Start()
+            Environment.SetEnvironmentVariable("https_proxy", "http://" & listener.LocalEndpoint.ToString())
+            Task.Run(Sub()
+                         Do
+                             Dim client = listener.AcceptTcpClient()
+                             Task.Run(Sub() Answer(client, certificate, pathEnd, body))
+                         Loop
+                     End Sub)
+        End Sub
+
+        Private Shared Sub Answer(client As TcpClient, certificate As X509Certificate2, pathEnd As String, body As String)
+            Using tunnel = client.GetStream()
+                ReadHead(tunnel)
+                Dim established = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
+                tunnel.Write(established, 0, established.Length)
+                Using tls As New SslStream(tunnel)
+                    tls.AuthenticateAsServer(certificate)
+                    Dim content = If(ReadHead(tls).Split(" "c)(1).EndsWith(pathEnd), body, Nothing)
+                    Dim answer = Encoding.ASCII.GetBytes($"HTTP/1.1 {If(content Is Nothing, "404 Not Found", "200 OK")}{vbCrLf}Content-Length: {If(content, "").Length}{vbCrLf}Connection: close{vbCrLf}{vbCrLf}{content}")
+                    tls.Write(answer, 0, answer.Length)
+                End Using
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' Reads a request's head byte by byte, so that nothing after it is taken, and gives its first line.
+        ''' </summary>
+        Private Shared Function ReadHead(stream As Stream) As String
+            Dim head As New StringBuilder()
+            Do Until head.ToString().EndsWith(vbCrLf & vbCrLf)
+                head.Append(ChrW(stream.ReadByte()))
+            Loop
+            Return head.ToString().Split({vbCrLf}, StringSplitOptions.None)(0)
+        End Function
+
+        Private Shared Function OpenSsl(arguments As String) As String
+            Using p = Process.Start(New ProcessStartInfo("openssl", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                Dim output = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                Return output
+            End Using
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            listener.Stop()
+            Environment.SetEnvironmentVariable("https_proxy", Nothing)
+            File.Delete(trusted)
         End Sub
     End Class
 
@@ -79,6 +151,24 @@ Public Class DownloadTests
                      {DownloadDialog.WhisperState_Lbl.Text, DownloadDialog.fffmpegState_Lbl.Text, DownloadDialog.ModelState_Lbl.Text})
         Assert.StartsWith("The program needs Whisper", DownloadDialog.Text_TB.Text)
         Assert.Contains("File whisper-cli.exe is not exist.", form.RichTextBox1.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DownloadsThatFailInTheDialogAreReportedAsAFailure()
+        NewFolder()
+        Dim form = OpenForm()
+        Using proxy As New HostsProxy("/releases/latest", "{""tag_name"":""v1"",""name"":""v1"",""published_at"":""2026-12-01T00:00:00Z"",""assets"":[{""name"":""whisper-bin-x64.zip"",""browser_download_url"":""https://github.com/gone/whisper-bin-x64.zip""}]}")
+            ' The dialog as the start-up check hands it over: nothing found, so all three are fetched.
+            Dim dialog As New Downloading With {.CheckResult = DownloadDialog.CheckResult, .translations = DownloadDialog.translations, .enLangDict = DownloadDialog.enLangDict,
+                                                .currentLanguage = DownloadDialog.currentLanguage, .WhisperFolder = "Whisper", .ffmpegFolder = "ffmpeg", .ModelFolder = "Models"}
+            dialog.Show()
+            Messages.Clear()
+            dialog.Download_BTN.PerformClick()
+            Pump(Function() Messages.Count > 0)
+            Assert.Equal({"Download failed."}, Messages)
+            dialog.Close()
+        End Using
         form.Close()
     End Sub
 End Class

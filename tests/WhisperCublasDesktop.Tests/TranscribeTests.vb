@@ -75,7 +75,7 @@ Public Class TranscribeTests
         Dim form = FormWithOneFile()
         form.StartBTN.PerformClick()
         form.CancelBTN.PerformClick()
-        Pump(Function() Messages.Contains("Processing completed."))
+        Pump(Function() form.StartBTN.Enabled)
         Assert.False(File.Exists("here.txt"))
 
         Dim cancel As New CancellationTokenSource(300)
