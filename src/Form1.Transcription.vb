@@ -38,7 +38,7 @@ Partial Public Class Form1
         Await Task.Run(Async Function()
                            ' This loop runs on a thread-pool thread, so the controls it touches go
                            ' through the Safe helpers or Invoke. Cancellation is checked here
-                           ' between files, and W ends a whisper-cli that is running.
+                           ' between files, and RunProcess ends a whisper-cli that is running.
                            For Each row As DataGridViewRow In rows
                                ' Check for cancellation before processing each file
                                If cancellationToken1.IsCancellationRequested Then Exit For
@@ -128,7 +128,7 @@ Partial Public Class Form1
 
 
                 ' Start the process and capture output
-                W(WhisperExeFullPath, Command, RichTextBox1, cancellationToken1, False)
+                RunProcess(WhisperExeFullPath, Command, RichTextBox1, cancellationToken1, False)
 
                 ' Update the RichTextBox with new output
                 If RichTextBox1.InvokeRequired Then
@@ -252,8 +252,8 @@ Partial Public Class Form1
     ''' ffmpeg writes the sound as the 16 kHz mono WAV that whisper-cli reads.
     ''' </summary>
     Public Function ExtractAudioFromVideo(videoPath As String, outputAudio As String) As Boolean
-        Return W(ffmpegExeFullPath, $"-nostdin -hide_banner -y -i ""{videoPath}"" -vn -ar 16000 -ac 1 -c:a pcm_s16le ""{outputAudio}""",
-                 RichTextBox1, CancellationToken.None, False) = 0 AndAlso File.Exists(outputAudio)
+        Return RunProcess(ffmpegExeFullPath, $"-nostdin -hide_banner -y -i ""{videoPath}"" -vn -ar 16000 -ac 1 -c:a pcm_s16le ""{outputAudio}""",
+                          RichTextBox1, CancellationToken.None, False) = 0 AndAlso File.Exists(outputAudio)
     End Function
 
     ''' <summary>
@@ -286,7 +286,7 @@ Partial Public Class Form1
     ''' box's text when replace), and returns its exit code when it ends, -1 when it cannot start.
     ''' A cancelled token ends it.
     ''' </summary>
-    Public Function W(exe As String, arguments As String, box As RichTextBox, token As CancellationToken, replace As Boolean) As Integer
+    Public Function RunProcess(exe As String, arguments As String, box As RichTextBox, token As CancellationToken, replace As Boolean) As Integer
         AppendTextSafe(box, $"{Path.GetFileName(exe)} {arguments}", replace)
         Try
             Using process As New Process()

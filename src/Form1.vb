@@ -837,7 +837,7 @@ Partial Public Class Form1
                 End If
             End Using
         End If
-        If WhisperExeFullPath <> "" Then W(WhisperExeFullPath, "-h", RichTextBox2, CancellationToken.None, True)
+        If WhisperExeFullPath <> "" Then RunProcess(WhisperExeFullPath, "-h", RichTextBox2, CancellationToken.None, True)
         Dim card = GetGraphicsCardName()
         GraphicCardName_Lbl.Text = card
         Try

@@ -80,7 +80,7 @@ Public Class TranscribeTests
 
         Dim cancel As New CancellationTokenSource(300)
         Dim watch = Stopwatch.StartNew()
-        Assert.NotEqual(0, form.W("/bin/sleep", "30", form.RichTextBox1, cancel.Token, False))
+        Assert.NotEqual(0, form.RunProcess("/bin/sleep", "30", form.RichTextBox1, cancel.Token, False))
         Assert.True(watch.Elapsed.TotalSeconds < 10)
         form.Close()
     End Sub
