@@ -29,7 +29,7 @@ Partial Class Downloading
         ffmpegtxt_Lbl = New Label()
         Modeltxt_Lbl = New Label()
         WhisperState_Lbl = New Label()
-        fffmpegState_Lbl = New Label()
+        ffmpegState_Lbl = New Label()
         ModelState_Lbl = New Label()
         Restart_BTN = New Button()
         Download_BTN = New Button()
@@ -54,7 +54,7 @@ Partial Class Downloading
         TableLayoutPanel1.Controls.Add(ffmpegtxt_Lbl, 0, 1)
         TableLayoutPanel1.Controls.Add(Modeltxt_Lbl, 0, 2)
         TableLayoutPanel1.Controls.Add(WhisperState_Lbl, 1, 0)
-        TableLayoutPanel1.Controls.Add(fffmpegState_Lbl, 1, 1)
+        TableLayoutPanel1.Controls.Add(ffmpegState_Lbl, 1, 1)
         TableLayoutPanel1.Controls.Add(ModelState_Lbl, 1, 2)
         TableLayoutPanel1.Controls.Add(Restart_BTN, 0, 3)
         TableLayoutPanel1.Controls.Add(Download_BTN, 1, 3)
@@ -126,16 +126,16 @@ Partial Class Downloading
         WhisperState_Lbl.Text = "-"
         WhisperState_Lbl.TextAlign = ContentAlignment.MiddleCenter
         ' 
-        ' fffmpegState_Lbl
+        ' ffmpegState_Lbl
         ' 
-        fffmpegState_Lbl.AutoSize = True
-        fffmpegState_Lbl.Dock = DockStyle.Fill
-        fffmpegState_Lbl.Location = New Point(135, 40)
-        fffmpegState_Lbl.Name = "fffmpegState_Lbl"
-        fffmpegState_Lbl.Size = New Size(103, 40)
-        fffmpegState_Lbl.TabIndex = 9
-        fffmpegState_Lbl.Text = "-"
-        fffmpegState_Lbl.TextAlign = ContentAlignment.MiddleCenter
+        ffmpegState_Lbl.AutoSize = True
+        ffmpegState_Lbl.Dock = DockStyle.Fill
+        ffmpegState_Lbl.Location = New Point(135, 40)
+        ffmpegState_Lbl.Name = "ffmpegState_Lbl"
+        ffmpegState_Lbl.Size = New Size(103, 40)
+        ffmpegState_Lbl.TabIndex = 9
+        ffmpegState_Lbl.Text = "-"
+        ffmpegState_Lbl.TextAlign = ContentAlignment.MiddleCenter
         ' 
         ' ModelState_Lbl
         ' 
@@ -244,7 +244,7 @@ Partial Class Downloading
     Friend WithEvents ffmpegtxt_Lbl As Label
     Friend WithEvents Modeltxt_Lbl As Label
     Friend WithEvents WhisperState_Lbl As Label
-    Friend WithEvents fffmpegState_Lbl As Label
+    Friend WithEvents ffmpegState_Lbl As Label
     Friend WithEvents ModelState_Lbl As Label
     Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
     Friend WithEvents Text_TB As RichTextBox

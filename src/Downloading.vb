@@ -32,7 +32,7 @@ Public Class Downloading
 
     Private Sub Downloading_Load(sender As Object, e As EventArgs) Handles Me.Load
         LabelChanger(WhisperState_Lbl, CheckResult.Whisper, Whisper_PB)
-        LabelChanger(fffmpegState_Lbl, CheckResult.ffmpeg, ffmpeg_PB)
+        LabelChanger(ffmpegState_Lbl, CheckResult.ffmpeg, ffmpeg_PB)
         LabelChanger(ModelState_Lbl, CheckResult.Model, Model_PB)
         LoadTranslation()
         Restart_BTN.Enabled = False

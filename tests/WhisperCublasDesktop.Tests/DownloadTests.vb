@@ -148,7 +148,7 @@ Public Class DownloadTests
         Dim form = OpenForm()
         Assert.NotNull(DownloadDialog)
         Assert.Equal({"Not found", "Found", "Not found"},
-                     {DownloadDialog.WhisperState_Lbl.Text, DownloadDialog.fffmpegState_Lbl.Text, DownloadDialog.ModelState_Lbl.Text})
+                     {DownloadDialog.WhisperState_Lbl.Text, DownloadDialog.ffmpegState_Lbl.Text, DownloadDialog.ModelState_Lbl.Text})
         Assert.StartsWith("The program needs Whisper", DownloadDialog.Text_TB.Text)
         Assert.Contains("File whisper-cli.exe is not exist.", form.RichTextBox1.Text)
         form.Close()
