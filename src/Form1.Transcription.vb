@@ -53,12 +53,12 @@ Partial Public Class Form1
                                    ' Update percentage of total duration processed
                                    If totalSec <> -1 Then
                                        ' Convert the time strings to TimeSpan objects
-                                       Dim time1 As TimeSpan = ParseTimeString(row.Cells("Timing").Value?.ToString())
+                                       Dim duration As TimeSpan = ParseTimeString(row.Cells("Timing").Value?.ToString())
                                        ' currentSec adds up across files, and the bar shows the
                                        ' running total against totalSec. For example, with
                                        ' totalSec 600 and two files of 150 s each, the bar reads
                                        ' 25 and then 50.
-                                       currentSec += TimeSpanToSeconds(time1)
+                                       currentSec += TimeSpanToSeconds(duration)
                                        ' Calculate percentage processed
                                        Dim percentageProcessed As Integer = CInt((currentSec / totalSec) * 100)
                                        ' Update progress bar

@@ -603,16 +603,16 @@ Partial Public Class Form1
                     TableLayoutPanel4.Controls.Add(newRow.RemoveButton, 4, newRowIndex)
                 Else
                     ' Достаём элементы из заменяемой строки
-                    Dim cell As Control = TableLayoutPanel4.GetControlFromPosition(0, replaceNUM)
-                    Dim cell1 As Control = TableLayoutPanel4.GetControlFromPosition(1, replaceNUM)
-                    Dim cell2 As Control = TableLayoutPanel4.GetControlFromPosition(2, replaceNUM)
+                    Dim modelCell As Control = TableLayoutPanel4.GetControlFromPosition(0, replaceNUM)
+                    Dim pathCell As Control = TableLayoutPanel4.GetControlFromPosition(1, replaceNUM)
+                    Dim statusCell As Control = TableLayoutPanel4.GetControlFromPosition(2, replaceNUM)
 
                     ' Заполняем текстом
-                    cell.Text = newRow.ModelTextBox.Text
-                    cell1.Text = newRow.PathTextBox.Text
-                    cell2.Text = newRow.StatusLabel.Text
+                    modelCell.Text = newRow.ModelTextBox.Text
+                    pathCell.Text = newRow.PathTextBox.Text
+                    statusCell.Text = newRow.StatusLabel.Text
                     ' The row keeps its visible controls, which RemoveRow later disposes
-                    newRow = New ModelRow With {.ModelTextBox = cell, .PathTextBox = cell1, .StatusLabel = cell2,
+                    newRow = New ModelRow With {.ModelTextBox = modelCell, .PathTextBox = pathCell, .StatusLabel = statusCell,
                         .BrowseButton = TableLayoutPanel4.GetControlFromPosition(3, replaceNUM), .RemoveButton = TableLayoutPanel4.GetControlFromPosition(4, replaceNUM)}
                 End If
 
