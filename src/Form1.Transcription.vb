@@ -82,7 +82,7 @@ Partial Public Class Form1
         totalSec = -1
     End Function
 
-    ' New method to process a single row
+    ' Processes a single row
     Private Async Function ProcessSingleRowSync(row As DataGridViewRow, cancellationToken1 As CancellationToken) As Task
         ' Every exception is caught here and logged with the row index, so one bad file does not
         ' stop the rest of the batch.
@@ -173,7 +173,7 @@ Partial Public Class Form1
 
     End Function
 
-    ' Async version of your ExtractAudioFromVideo method
+    ' Async version of ExtractAudioFromVideo
     Public Async Function ExtractAudioFromVideoAsync(videoPath As String, Optional outputAudio As String = "audio.wav") As Task(Of Boolean)
         ' This wraps the synchronous extractor in Task.Run so that an await from the UI thread
         ' does not block it.
