@@ -39,7 +39,7 @@ Public Class ModelsTests
 
     <Fact>
     Public Sub RemovingAMiddleModelShiftsTheRestUp()
-        Dim folder = LaidOutFolder()
+        LaidOutFolder()
         File.WriteAllText(Path.Combine("Models", "ggml-x.bin"), "stand-in model")
         File.WriteAllText(Path.Combine("Models", "ggml-y.bin"), "stand-in model")
         Dim form = OpenForm()
@@ -54,7 +54,7 @@ Public Class ModelsTests
 
     <Fact>
     Public Sub GridButtonsBrowseCloneAndRemoveARow()
-        Dim folder = LaidOutFolder()
+        LaidOutFolder()
         Dim form = OpenForm()
         FilesToPick.Enqueue(MakeMedia("one.wav", 1))
         form.Browse_Input_BTN.PerformClick()
